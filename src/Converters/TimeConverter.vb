@@ -1,0 +1,28 @@
+Imports System.Globalization
+Imports System.Text
+
+Namespace Converters
+    Public Class TimeConverter
+        Implements System.Windows.Data.IValueConverter
+
+        Public Function Convert(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.Convert
+
+            Dim d As DateTime
+            ' The value goes through its current-culture text and is parsed again. If that text
+            ' cannot be parsed, the box shows empty.
+            If DateTime.TryParse(value.ToString(), d) Then
+                Return New StringBuilder(d.ToString("dd-MM-yyyy HH:mm:ss")).ToString
+            End If
+            Return ""
+        End Function
+
+        Public Function ConvertBack(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.ConvertBack
+
+            ' Typed text is read with the current culture. Text that cannot be parsed throws
+            ' FormatException.
+            Return DateTime.Parse(value.ToString())
+
+        End Function
+    End Class
+
+End Namespace
