@@ -20,6 +20,11 @@ Namespace Converters
         Public Function ConvertBack(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.ConvertBack
             Dim result As TimeSpan = New TimeSpan(0)
             If Not value Is Nothing Then
+                ' Text with a day part or a fraction of a second, as Convert shows it, is read
+                ' back in that same [-][d.]hh:mm:ss[.fffffff] form.
+                If value.ToString().Contains(".") Then
+                    Return TimeSpan.ParseExact(value.ToString(), "c", CultureInfo.InvariantCulture)
+                End If
                 ' Only the first three colon-separated fields are read. Hours above 23 roll into
                 ' days, so "30:00:00" becomes 1.06:00:00.
                 Dim timefields() As String = value.ToString().Split(CChar(":"))

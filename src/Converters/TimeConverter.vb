@@ -18,8 +18,12 @@ Namespace Converters
 
         Public Function ConvertBack(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.ConvertBack
 
-            ' Typed text is read with the current culture. Text that cannot be parsed throws
-            ' FormatException.
+            ' Text in the shown dd-MM-yyyy HH:mm:ss form is read as such; other typed text is read
+            ' with the current culture. Text that cannot be parsed throws FormatException.
+            Dim d As DateTime
+            If DateTime.TryParseExact(value.ToString(), "dd-MM-yyyy HH:mm:ss", CultureInfo.InvariantCulture, DateTimeStyles.None, d) Then
+                Return d
+            End If
             Return DateTime.Parse(value.ToString())
 
         End Function
