@@ -1,5 +1,4 @@
 Imports System.Globalization
-Imports System.Text
 
 Namespace Converters
     Public Class TimeConverter
@@ -11,7 +10,7 @@ Namespace Converters
             ' The value goes through its current-culture text and is parsed again. If that text
             ' cannot be parsed, the box shows empty.
             If DateTime.TryParse(value.ToString(), d) Then
-                Return New StringBuilder(d.ToString("dd-MM-yyyy HH:mm:ss")).ToString
+                Return d.ToString("dd-MM-yyyy HH:mm:ss")
             End If
             Return ""
         End Function
